@@ -26,6 +26,8 @@ Partial Class frmMain
         Me.gbChannel = New System.Windows.Forms.GroupBox
         Me.barVin = New System.Windows.Forms.ProgressBar
         Me.lblFrequency = New System.Windows.Forms.Label
+        Me.btnChannel = New System.Windows.Forms.Button
+        Me.btnChangeVolt = New System.Windows.Forms.Button
         Me.tsmHelp = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmAbout = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmFile = New System.Windows.Forms.ToolStripMenuItem
@@ -52,6 +54,8 @@ Partial Class frmMain
         Me.gbChannel.BackColor = System.Drawing.SystemColors.Control
         Me.gbChannel.Controls.Add(Me.barVin)
         Me.gbChannel.Controls.Add(Me.lblFrequency)
+        Me.gbChannel.Controls.Add(Me.btnChannel)
+        Me.gbChannel.Controls.Add(Me.btnChangeVolt)
         Me.gbChannel.Cursor = System.Windows.Forms.Cursors.No
         Me.gbChannel.Font = New System.Drawing.Font("Tahoma", 16.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.gbChannel.Location = New System.Drawing.Point(12, 27)
@@ -68,7 +72,7 @@ Partial Class frmMain
         Me.barVin.Location = New System.Drawing.Point(24, 144)
         Me.barVin.Maximum = 1024
         Me.barVin.Name = "barVin"
-        Me.barVin.Size = New System.Drawing.Size(354, 32)
+        Me.barVin.Size = New System.Drawing.Size(198, 32)
         Me.barVin.Step = 1
         Me.barVin.TabIndex = 7
         '
@@ -85,6 +89,28 @@ Partial Class frmMain
         Me.lblFrequency.Size = New System.Drawing.Size(383, 67)
         Me.lblFrequency.TabIndex = 0
         Me.lblFrequency.Text = "0"
+        '
+        'btnChannel
+        '
+        Me.btnChannel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnChannel.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnChannel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnChannel.Location = New System.Drawing.Point(226, 144)
+        Me.btnChannel.Name = "btnChannel"
+        Me.btnChannel.Size = New System.Drawing.Size(75, 32)
+        Me.btnChannel.TabIndex = 1
+        Me.btnChannel.Text = "Gate time"
+        '
+        'btnChangeVolt
+        '
+        Me.btnChangeVolt.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnChangeVolt.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnChangeVolt.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnChangeVolt.Location = New System.Drawing.Point(303, 144)
+        Me.btnChangeVolt.Name = "btnChangeVolt"
+        Me.btnChangeVolt.Size = New System.Drawing.Size(75, 32)
+        Me.btnChangeVolt.TabIndex = 2
+        Me.btnChangeVolt.Text = "Input range"
         '
         'tsmHelp
         '
@@ -170,5 +196,7 @@ Partial Class frmMain
     Friend WithEvents tssOnLine As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents tsmAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents barVin As System.Windows.Forms.ProgressBar
+    Friend WithEvents btnChannel As System.Windows.Forms.Button
+    Friend WithEvents btnChangeVolt As System.Windows.Forms.Button
 
 End Class

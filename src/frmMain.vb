@@ -155,7 +155,7 @@ Public Class frmMain
         Dim backgroundColor As Color
 
         fontFreq = setFont(reg.registryRead("Status", "FreqFont", "Terminator Two;48;0"))
-        forceColor = Color.FromArgb(reg.registryRead("Status", "FreqColor", 0))
+        forceColor = Color.FromArgb(reg.registryRead("Status", "FreqColor", Color.Black.ToArgb))
         ' The default is the system control colour, so an unset value matches the form.
         backgroundColor = Color.FromArgb(reg.registryRead("Status", "FreqBackColor", SystemColors.Control.ToArgb))
         lblFrequency.Font = fontFreq
@@ -166,7 +166,7 @@ Public Class frmMain
 
 
         fontNorm = setFont(reg.registryRead("Status", "ChannelFont", "Tahoma;16;0"))
-        forceColor = Color.FromArgb(reg.registryRead("Status", "ChannelColor", 0))
+        forceColor = Color.FromArgb(reg.registryRead("Status", "ChannelColor", Color.Black.ToArgb))
         gbChannel.Font = fontNorm
         gbChannel.ForeColor = forceColor
         ' The group box takes the frequency background so both areas share one colour.
@@ -365,6 +365,7 @@ Public Class frmMain
     ' Gestione Menu ---------------------------------------------------------------------------------------------
     Private Sub tsmSetUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSetUp.Click
         frmSetUp.ShowDialog()
+        initText()
     End Sub
 
     Private Sub tsmExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExit.Click
@@ -375,11 +376,11 @@ Public Class frmMain
         frmAbout.ShowDialog()
     End Sub
 
-    Private Sub btnChannel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnChannel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChannel.Click
         frmConnectCounter.sendCMD(":22" & CommonFC3School.CR)
     End Sub
 
-    Private Sub btnChangeVolt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnChangeVolt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeVolt.Click
         frmConnectCounter.sendCMD(":23" & CommonFC3School.CR)
     End Sub
 
