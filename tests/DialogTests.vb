@@ -36,11 +36,13 @@ Public Class DialogTests
     End Sub
 
     Private Function aboutSays(ByVal main As frmMain) As String
+        Dim said As String = Nothing
         whenOpen("About FC3 School", Sub(about As frmAbout)
-            aboutSays = about.lblFirmware.Text
+            said = about.lblFirmware.Text
             about.btnOK.PerformClick()
         End Sub)
         main.tsmAbout.PerformClick()
+        Return said
     End Function
 
     <Fact>
