@@ -26,11 +26,7 @@ Public Class comm
     End Sub
 
     Public Sub close()
-        Try
-            port.Close()
-        Catch ex As Exception
-            ' The unit is gone: there is nothing left to close.
-        End Try
+        port.Close()
     End Sub
 
     Public Sub send(ByVal command As String)
