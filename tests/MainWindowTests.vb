@@ -38,7 +38,7 @@ Public Class MainWindowTests
         Threading.Thread.Sleep(3000)
         Dim second As Process = start(runtime, program)
         Try
-            Assert.True(start("xdotool", "search --sync --name ""^Already Running \[FC3School\]$"" windowfocus --sync key Return").WaitForExit(30000))
+            Assert.True(start("xdotool", "search --sync --onlyvisible --name ""^Already Running \[FC3School\]$"" key --window %1 Return").WaitForExit(30000))
             Assert.True(second.WaitForExit(10000))
             Assert.False(first.HasExited)
         Finally
