@@ -11,8 +11,10 @@ Public Class frmMain
         End If
 
         ' Save form size
-        reg.registryWrite("Status", "MainWidth", CType(Size.Width, Integer))
-        reg.registryWrite("Status", "MainHeight", CType(Size.Height, Integer))
+        If WindowState <> FormWindowState.Minimized Then
+            reg.registryWrite("Status", "MainWidth", CType(Size.Width, Integer))
+            reg.registryWrite("Status", "MainHeight", CType(Size.Height, Integer))
+        End If
 
         If Log.flagDebug Then
             Log.logTitle("FC3 program exit.")
@@ -131,7 +133,7 @@ Public Class frmMain
                 gbChannel.Text = " [Gate time 100mSec] "
             Case 2                                      ' 10 mSec
                 If frequency Then
-                    lblFrequency.Text = Strings.Left(stringText, Len(stringText) - 2)
+                    lblFrequency.Text = Strings.Left(stringText, Math.Max(Len(stringText) - 2, 0))
                 Else
                     lblFrequency.Text = stringText
                 End If

@@ -41,6 +41,18 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
+    Public Sub tenMilliSecondGateCutsASingleDigitToNothing()
+        plugIn("--freq", "5")
+        run(Sub()
+            Dim main As frmMain = startMain()
+            main.btnChannel.PerformClick()
+            main.btnChannel.PerformClick()
+            waitFor(Function() main.gbChannel.Text.StartsWith(" [Gate time 10mSec] "))
+            Assert.Equal("", main.lblFrequency.Text)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub unplugSaysConnectionLostAndGoesOffLine()
         plugIn()
         run(Sub()
