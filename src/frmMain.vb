@@ -6,14 +6,14 @@ Public Class frmMain
         If Location.X < 0 Or Location.Y < 0 Then
             ' Don't save 'off screen' locations like the minimized form's (-32000,-32000).
         Else
-            reg.registryWrite("Status", "MainPosX", CType(Location.X, Integer))
-            reg.registryWrite("Status", "MainPosY", CType(Location.Y, Integer))
+            reg.registryWrite("Status", "MainPosX", Location.X)
+            reg.registryWrite("Status", "MainPosY", Location.Y)
         End If
 
         ' Save form size
         If WindowState <> FormWindowState.Minimized Then
-            reg.registryWrite("Status", "MainWidth", CType(Size.Width, Integer))
-            reg.registryWrite("Status", "MainHeight", CType(Size.Height, Integer))
+            reg.registryWrite("Status", "MainWidth", Size.Width)
+            reg.registryWrite("Status", "MainHeight", Size.Height)
         End If
 
         If Log.flagDebug Then
@@ -111,9 +111,9 @@ Public Class frmMain
         ' Example: a raw 512000 becomes 512.0 and fills half of barVin (Maximum 1024). A result
         ' outside 0..1024 is rejected by ProgressBar.Value.
         vin /= 1000
-        gateTime = Val(bufferRX(12))
-        preScale = Val(bufferRX(13))
-        factor = Val(bufferRX(14))
+        gateTime = bufferRX(12)
+        preScale = bufferRX(13)
+        factor = bufferRX(14)
 
         stringText = Format(frequency, "###,###,##0")
 
@@ -289,7 +289,7 @@ Public Class frmMain
 
     Private Sub setRegistryAndPid()
         reg.registryKeyValue = "Software\BrareVik\FC3 School\"
-        ProductID(0) = CUShort(65026)
+        ProductID(0) = 65026
     End Sub
 
     Private Delegate Sub MarshalToForm(ByVal action As String, ByVal textToAdd As String)
