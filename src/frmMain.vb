@@ -153,24 +153,24 @@ Public Class frmMain
     Private Sub initText()
         Dim fontFreq As Font
         Dim fontNorm As Font
-        Dim forceColor As Color
+        Dim textColor As Color
         Dim backgroundColor As Color
 
         fontFreq = setFont(reg.registryRead("Status", "FreqFont", "Terminator Two;48;0"))
-        forceColor = Color.FromArgb(reg.registryRead("Status", "FreqColor", Color.Black.ToArgb))
+        textColor = Color.FromArgb(reg.registryRead("Status", "FreqColor", Color.Black.ToArgb))
         ' The default is the system control colour, so an unset value matches the form.
         backgroundColor = Color.FromArgb(reg.registryRead("Status", "FreqBackColor", SystemColors.Control.ToArgb))
         lblFrequency.Font = fontFreq
         ' Font.Size is in points, with 30 added as a margin. Example: 48 gives a height of 78.
         lblFrequency.Height = fontFreq.Size + 30
-        lblFrequency.ForeColor = forceColor
+        lblFrequency.ForeColor = textColor
         lblFrequency.BackColor = backgroundColor
 
 
         fontNorm = setFont(reg.registryRead("Status", "ChannelFont", "Tahoma;16;0"))
-        forceColor = Color.FromArgb(reg.registryRead("Status", "ChannelColor", Color.Black.ToArgb))
+        textColor = Color.FromArgb(reg.registryRead("Status", "ChannelColor", Color.Black.ToArgb))
         gbChannel.Font = fontNorm
-        gbChannel.ForeColor = forceColor
+        gbChannel.ForeColor = textColor
         ' The group box takes the frequency background so both areas share one colour.
         gbChannel.BackColor = backgroundColor
     End Sub
@@ -179,19 +179,15 @@ Public Class frmMain
     ''' Expects "name;size;style", where style is the integer FontStyle flags. "Tahoma;16;0" is
     ''' regular Tahoma at 16 points. Fewer than three fields throw IndexOutOfRangeException.
     ''' </summary>
-    Private Function setFont(ByVal reg As String) As Font
-        Dim fontWord As String
+    Private Function setFont(ByVal fontWord As String) As Font
         Dim fontName As String
         Dim fontSize As Single
         Dim style As FontStyle
-        Dim newFont As Font
 
-        fontWord = reg
         fontName = fontWord.Split(";")(0)
         fontSize = Val(fontWord.Split(";")(1))
         style = CType(fontWord.Split(";")(2), FontStyle)
-        newFont = New Font(fontName, fontSize, style)
-        Return newFont
+        Return New Font(fontName, fontSize, style)
     End Function
 
     Private Function getOffset() As Integer
