@@ -191,7 +191,7 @@ Public Class frmMain
     End Function
 
     Private Function getOffset() As Integer
-        Dim bufferRX(4) As Byte
+        Dim bufferRX() As Byte
         Dim value As Integer
 
         If frmConnectCounter.status = 0 Then
@@ -260,7 +260,7 @@ Public Class frmMain
     ' E' gia' in esecuzione -------------------------------------------------------------------------------------------------
     Private Function AlreadyRunning() As Boolean
         Dim procs() As Process
-        Dim pid As Integer
+        Dim index As Integer
         Dim currentProcess As Process
         Dim currentProcessName As String
 
@@ -272,10 +272,10 @@ Public Class frmMain
         ' Only this process has the name, so there is nothing to compare.
         If procs.Length = 1 Then Return False
 
-        For pid = 0 To procs.Length - 1
+        For index = 0 To procs.Length - 1
             ' Only an instance started later than another one exits, so the oldest instance keeps
             ' running.
-            If procs(pid).StartTime < currentProcess.StartTime Then
+            If procs(index).StartTime < currentProcess.StartTime Then
                 MessageBox.Show("Another instance is already running.", "Already Running [" & currentProcessName & "]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return True
             End If
